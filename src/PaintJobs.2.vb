@@ -468,8 +468,8 @@ Partial Public Class PaintJobs
             Case "Enter" : KeySelect = Keys.Return
             Case "Return" : KeySelect = Keys.Return
             Case "Back" : KeySelect = Keys.Back
-            ' Unknown or absent KEYSELECT text binds NumPad0.
-            Case Else : KeySelect = Keys.NumPad0
+            ' Unknown or absent KEYSELECT text binds NumPad5.
+            Case Else : KeySelect = Keys.NumPad5
         End Select
 
         variable = Settings.GetValue("SETTINGS", "KEYBACK")

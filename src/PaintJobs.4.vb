@@ -1442,6 +1442,9 @@ Partial Public Class PaintJobs
         End If
 
         If phoneselect Then
+            If MenuID = 6 Or MenuID = 10 Or MenuID = 11 Or MenuID = 15 Or MenuID = 16 Or (MenuID >= 22 And MenuID <= 26) Or MenuID = 28 Or MenuID = 32 Or MenuID = 33 Or MenuID = 37 Or MenuID = 38 Or (MenuID >= 44 And MenuID <= 48) Or MenuID = 50 Or MenuID = 54 Or MenuID = 55 Or MenuID = 59 Or MenuID = 60 Or MenuID = 61 Or MenuID = 62 Then
+                SetColors()
+            End If
 
             If MenuID = 5 Or MenuID = 17 Or MenuID = 27 Or MenuID = 39 Or MenuID = 49 Then
                 If Cursory <> 6 Then
@@ -1674,9 +1677,6 @@ Partial Public Class PaintJobs
                 End If
             End If
 
-            If MenuID = 6 Or MenuID = 10 Or MenuID = 11 Or MenuID = 15 Or MenuID = 16 Or (MenuID >= 22 And MenuID <= 26) Or MenuID = 28 Or MenuID = 32 Or MenuID = 33 Or MenuID = 37 Or MenuID = 38 Or (MenuID >= 44 And MenuID <= 48) Or MenuID = 50 Or MenuID = 54 Or MenuID = 55 Or MenuID = 59 Or MenuID = 60 Or MenuID = 61 Or MenuID = 62 Then
-                SetColors()
-            End If
         End If
 
         If phoneback Then
