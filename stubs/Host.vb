@@ -43,13 +43,7 @@ Public Class ScriptDomain
             End If
             If speed <> 0 Then vehicle.EngineRunning = True
         End If
-        For Each script In Scripts
-            Try
-                script.RaiseTick()
-            Catch ex As Exception
-                LastError = ex
-            End Try
-        Next
+        RaiseOnEach(Sub(script) script.RaiseTick())
     End Sub
 
     ''' <summary>
@@ -59,17 +53,24 @@ Public Class ScriptDomain
     Public Sub KeyDown(key As Keys)
         If key = Keys.F AndAlso Not Game.PressedKeys.Contains(key) Then Game.Player.Character.InVehicle = Not Game.Player.Character.InVehicle
         Game.PressedKeys.Add(key)
-        For Each script In Scripts
-            Try
-                script.RaiseKeyDown(New KeyEventArgs(key))
-            Catch ex As Exception
-                LastError = ex
-            End Try
-        Next
+        RaiseOnEach(Sub(script) script.RaiseKeyDown(New KeyEventArgs(key)))
     End Sub
 
     Public Sub KeyUp(key As Keys)
         Game.PressedKeys.Remove(key)
+    End Sub
+
+    ''' <summary>
+    ''' Raises an event on each script; an exception is kept and the next script goes on.
+    ''' </summary>
+    Private Sub RaiseOnEach(raise As Action(Of Script))
+        For Each script In Scripts
+            Try
+                raise(script)
+            Catch ex As Exception
+                LastError = ex
+            End Try
+        Next
     End Sub
 End Class
 
