@@ -433,7 +433,7 @@ Partial Public Class PaintJobs
                 Cursorx = 16
             End If
 
-            If MenuID = 6 Or MenuID = 28 Or MenuID = 50 Then
+            If MenuID = 6 Or (MenuID >= 22 And MenuID <= 26) Or MenuID = 28 Or (MenuID >= 44 And MenuID <= 48) Or MenuID = 50 Or MenuID = 61 Or MenuID = 62 Then
                 If Cursory > 5 Then
                     Cursory = 5
                 End If

@@ -73,6 +73,8 @@ Public Class RuleTests
     <Theory>
     <InlineData(5, 9, 0, 1, 6)>
     <InlineData(6, 9, 0, 1, 5)>
+    <InlineData(22, 9, 0, 1, 5)>
+    <InlineData(62, 9, 0, 1, 5)>
     <InlineData(5, 4, 20, 16, 5)>
     <InlineData(5, 0, 17, 1, 2)>
     <InlineData(5, 1, -1, 17, 1)>
