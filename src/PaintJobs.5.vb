@@ -364,6 +364,8 @@ Partial Public Class PaintJobs
                         Dim WavePlayer = New DirectSoundOut
                         WaveObj.Volume = Volume
                         WavePlayer.Init(WaveObj)
+                        ' Disposing WaveObj once playback has stopped also closes AudioFile.
+                        AddHandler WavePlayer.PlaybackStopped, Sub(sender, e) WaveObj.Dispose()
                         WavePlayer.Play()
                     End If
                     If SoundType = 1 Then
@@ -372,6 +374,7 @@ Partial Public Class PaintJobs
                         Dim WavePlayer1 = New DirectSoundOut
                         WaveObj1.Volume = Volume
                         WavePlayer1.Init(WaveObj1)
+                        AddHandler WavePlayer1.PlaybackStopped, Sub(sender, e) WaveObj1.Dispose()
                         WavePlayer1.Play()
                         ' Script.Wait pauses this script for 2400 ms so the second clip starts
                         ' after the first. This script does no other work during that time.
@@ -381,6 +384,7 @@ Partial Public Class PaintJobs
                         Dim WavePlayer2 = New DirectSoundOut
                         WaveObj2.Volume = Volume
                         WavePlayer2.Init(WaveObj2)
+                        AddHandler WavePlayer2.PlaybackStopped, Sub(sender, e) WaveObj2.Dispose()
                         WavePlayer2.Play()
                     End If
 
@@ -523,6 +527,7 @@ Partial Public Class PaintJobs
                             Dim WavePlayer = New DirectSoundOut
                             WaveObj.Volume = Volume
                             WavePlayer.Init(WaveObj)
+                            AddHandler WavePlayer.PlaybackStopped, Sub(sender, e) WaveObj.Dispose()
                             WavePlayer.Play()
                         End If
                         If SoundType = 1 Then
@@ -531,6 +536,7 @@ Partial Public Class PaintJobs
                             Dim WavePlayer1 = New DirectSoundOut
                             WaveObj1.Volume = Volume
                             WavePlayer1.Init(WaveObj1)
+                            AddHandler WavePlayer1.PlaybackStopped, Sub(sender, e) WaveObj1.Dispose()
                             WavePlayer1.Play()
                             Script.Wait(2400)
                             Dim AudioFile2 = New WaveFileReader(".\scripts\PaintJobs\Sounds\Rockstar_Spray_2.wav")
@@ -538,6 +544,7 @@ Partial Public Class PaintJobs
                             Dim WavePlayer2 = New DirectSoundOut
                             WaveObj2.Volume = Volume
                             WavePlayer2.Init(WaveObj2)
+                            AddHandler WavePlayer2.PlaybackStopped, Sub(sender, e) WaveObj2.Dispose()
                             WavePlayer2.Play()
                         End If
                     End If
