@@ -79,22 +79,22 @@ Partial Public Class PaintJobs
         If Cursory = 1 Then
             ' Steps are 4, so from 0 the values go 0, 4 and on to 252, then the clamp turns 256
             ' into 255. Coming down from 255 they go 251 and on to 3, and -1 becomes 0.
-            If LeftNotJustPressed Then CustomRed -= 4
-            If RightNotJustPressed Then CustomRed += 4
+            If LeftHeld Then CustomRed -= 4
+            If RightHeld Then CustomRed += 4
         End If
 
         If Cursory = 2 Then
-            If LeftNotJustPressed Then CustomGreen -= 4
-            If RightNotJustPressed Then CustomGreen += 4
+            If LeftHeld Then CustomGreen -= 4
+            If RightHeld Then CustomGreen += 4
         End If
 
         If Cursory = 3 Then
-            If LeftNotJustPressed Then CustomBlue -= 4
-            If RightNotJustPressed Then CustomBlue += 4
+            If LeftHeld Then CustomBlue -= 4
+            If RightHeld Then CustomBlue += 4
         End If
 
-        If UpHeld Then Cursory -= 1
-        If down Then Cursory += 1
+        If UpJustPressed Then Cursory -= 1
+        If DownJustPressed Then Cursory += 1
         If Cursory > 4 Then Cursory = 4
         If Cursory < 1 Then Cursory = 1
         ' These clamps must stay ahead of Color.FromArgb below, which throws for a component
@@ -178,7 +178,7 @@ Partial Public Class PaintJobs
         ' SetColors records the paint now on the vehicle, preview included, as the state a later
         ' back restores. Then 70 to 74 go to 22 to 26, and 82 to 86 go to 44 to 48; other IDs stay
         ' on this menu.
-        If phoneselect And Cursory = 4 Then
+        If SelectJustPressed And Cursory = 4 Then
             SetColors()
             If MenuID >= 70 And MenuID <= 74 Then
                 MenuID -= 48
@@ -193,7 +193,7 @@ Partial Public Class PaintJobs
         End If
         ' Back drops the preview by restoring what SetColors last recorded, then moves to the
         ' parent menu.
-        If phoneback Then
+        If BackJustPressed Then
             ReturnColors()
             ' These three run first and send the first entry of each block to 5, 27 or 49. Those
             ' results sit below every range tested after them.

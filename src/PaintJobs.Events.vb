@@ -247,12 +247,12 @@ Partial Public Class PaintJobs
                 If MenuID = 0 Then MenuID = 1
                 ShowMenu()
                 ' The key flags are cleared after ShowMenu, so every tick starts with them False.
-                UpHeld = False
-                down = False
-                right = False
-                left = False
-                phoneback = False
-                phoneselect = False
+                UpJustPressed = False
+                DownJustPressed = False
+                RightJustPressed = False
+                LeftJustPressed = False
+                BackJustPressed = False
+                SelectJustPressed = False
                 MenuPending = True
                 ShowInfo()
                 ' Disabling a control lasts one frame only, so this must be repeated on each tick

@@ -14,17 +14,17 @@ Partial Public Class PaintJobs
     ''' </summary>
     Sub CheckPressed()
         If Not UsePhoneKeys
-            RightNotJustPressed = Game.IsKeyPressed(KeyRight)
-            LeftNotJustPressed = Game.IsKeyPressed(KeyLeft)
+            RightHeld = Game.IsKeyPressed(KeyRight)
+            LeftHeld = Game.IsKeyPressed(KeyLeft)
         Else
             ' Control group 2 is used for every phone control read in this class.
-            RightNotJustPressed = Game.IsControlPressed(2, GTA.Control.PhoneRight)
-            LeftNotJustPressed = Game.IsControlPressed(2, GTA.Control.PhoneLeft)
+            RightHeld = Game.IsControlPressed(2, GTA.Control.PhoneRight)
+            LeftHeld = Game.IsControlPressed(2, GTA.Control.PhoneLeft)
         End If
     End Sub
     ''' <summary>
-    ''' Turns each input into a one-call pulse. The flags ending in t, and UpPressed, are re-arm
-    ''' flags that are True while the input is up. When the input goes down while armed, the pulse
+    ''' Turns each input into a one-call pulse. The ...Released flags are re-arm flags that are
+    ''' True while the input is up. When the input goes down while armed, the pulse
     ''' is True for exactly this call and the flag is disarmed, so the pulse reads False on later
     ''' calls until the input is released.
     ''' </summary>
@@ -33,137 +33,137 @@ Partial Public Class PaintJobs
         ' press can register.
         If Not UsePhoneKeys
             If Game.IsKeyPressed(KeyRight) Then
-                If Not rightt Then right = False
-                If rightt Then
-                    right = True
-                    rightt = False
+                If Not RightReleased Then RightJustPressed = False
+                If RightReleased Then
+                    RightJustPressed = True
+                    RightReleased = False
                 End If
             End If
             If Not Game.IsKeyPressed(KeyRight) Then
-                right = False
-                rightt = True
+                RightJustPressed = False
+                RightReleased = True
             End If
             If Game.IsKeyPressed(KeyLeft) Then
-                If Not leftt Then left = False
-                If leftt Then
-                    left = True
-                    leftt = False
+                If Not LeftReleased Then LeftJustPressed = False
+                If LeftReleased Then
+                    LeftJustPressed = True
+                    LeftReleased = False
                 End If
             End If
             If Not Game.IsKeyPressed(KeyLeft) Then
-                left = False
-                leftt = True
+                LeftJustPressed = False
+                LeftReleased = True
             End If
             If Game.IsKeyPressed(KeyUps) Then
-                If Not UpPressed Then UpHeld = False
-                If UpPressed Then
-                    UpHeld = True
-                    UpPressed = False
+                If Not UpReleased Then UpJustPressed = False
+                If UpReleased Then
+                    UpJustPressed = True
+                    UpReleased = False
                 End If
             End If
             If Not Game.IsKeyPressed(KeyUps) Then
-                UpHeld = False
-                UpPressed = True
+                UpJustPressed = False
+                UpReleased = True
             End If
             If Game.IsKeyPressed(KeyDowns) Then
-                If Not downt Then down = False
-                If downt Then
-                    down = True
-                    downt = False
+                If Not DownReleased Then DownJustPressed = False
+                If DownReleased Then
+                    DownJustPressed = True
+                    DownReleased = False
                 End If
             End If
             If Not Game.IsKeyPressed(KeyDowns) Then
-                down = False
-                downt = True
+                DownJustPressed = False
+                DownReleased = True
             End If
             If Game.IsKeyPressed(KeySelect) Then
-                If Not selectt Then phoneselect = False
-                If selectt Then
-                    phoneselect = True
-                    selectt = False
+                If Not SelectReleased Then SelectJustPressed = False
+                If SelectReleased Then
+                    SelectJustPressed = True
+                    SelectReleased = False
                 End If
             End If
             If Not Game.IsKeyPressed(KeySelect) Then
-                phoneselect = False
-                selectt = True
+                SelectJustPressed = False
+                SelectReleased = True
             End If
             If Game.IsKeyPressed(KeyBack) Then
-                If Not backt Then phoneback = False
-                If backt Then
-                    phoneback = True
-                    backt = False
+                If Not BackReleased Then BackJustPressed = False
+                If BackReleased Then
+                    BackJustPressed = True
+                    BackReleased = False
                 End If
             End If
             If Not Game.IsKeyPressed(KeyBack) Then
-                phoneback = False
-                backt = True
+                BackJustPressed = False
+                BackReleased = True
             End If
         Else
             If Game.IsControlPressed(2, GTA.Control.PhoneRight) Then
-                If Not rightt Then right = False
-                If rightt Then
-                    right = True
-                    rightt = False
+                If Not RightReleased Then RightJustPressed = False
+                If RightReleased Then
+                    RightJustPressed = True
+                    RightReleased = False
                 End If
             End If
             If Not Game.IsControlPressed(2, GTA.Control.PhoneRight) Then
-                right = False
-                rightt = True
+                RightJustPressed = False
+                RightReleased = True
             End If
             If Game.IsControlPressed(2, GTA.Control.PhoneLeft) Then
-                If Not leftt Then left = False
-                If leftt Then
-                    left = True
-                    leftt = False
+                If Not LeftReleased Then LeftJustPressed = False
+                If LeftReleased Then
+                    LeftJustPressed = True
+                    LeftReleased = False
                 End If
             End If
             If Not Game.IsControlPressed(2, GTA.Control.PhoneLeft) Then
-                left = False
-                leftt = True
+                LeftJustPressed = False
+                LeftReleased = True
             End If
             If Game.IsControlPressed(2, GTA.Control.PhoneUp) Then
-                If Not UpPressed Then UpHeld = False
-                If UpPressed Then
-                    UpHeld = True
-                    UpPressed = False
+                If Not UpReleased Then UpJustPressed = False
+                If UpReleased Then
+                    UpJustPressed = True
+                    UpReleased = False
                 End If
             End If
             If Not Game.IsControlPressed(2, GTA.Control.PhoneUp) Then
-                UpHeld = False
-                UpPressed = True
+                UpJustPressed = False
+                UpReleased = True
             End If
             If Game.IsControlPressed(2, GTA.Control.PhoneDown) Then
-                If Not downt Then down = False
-                If downt Then
-                    down = True
-                    downt = False
+                If Not DownReleased Then DownJustPressed = False
+                If DownReleased Then
+                    DownJustPressed = True
+                    DownReleased = False
                 End If
             End If
             If Not Game.IsControlPressed(2, GTA.Control.PhoneDown) Then
-                down = False
-                downt = True
+                DownJustPressed = False
+                DownReleased = True
             End If
             If Game.IsControlPressed(2, GTA.Control.PhoneSelect) Then
-                If Not selectt Then phoneselect = False
-                If selectt Then
-                    phoneselect = True
-                    selectt = False
+                If Not SelectReleased Then SelectJustPressed = False
+                If SelectReleased Then
+                    SelectJustPressed = True
+                    SelectReleased = False
                 End If
             End If
             If Not Game.IsControlPressed(2, GTA.Control.PhoneSelect) Then
-                phoneselect = False
-                selectt = True
+                SelectJustPressed = False
+                SelectReleased = True
             End If
             If Game.IsControlPressed(2, GTA.Control.PhoneCancel) Then
-                If Not backt Then phoneback = False
-                If backt Then
-                    phoneback = True
-                    backt = False
+                If Not BackReleased Then BackJustPressed = False
+                If BackReleased Then
+                    BackJustPressed = True
+                    BackReleased = False
                 End If
             End If
             If Not Game.IsControlPressed(2, GTA.Control.PhoneCancel) Then
-                phoneback = False
-                backt = True
+                BackJustPressed = False
+                BackReleased = True
             End If
         End If
     End Sub
@@ -209,8 +209,8 @@ Partial Public Class PaintJobs
         Text.Draw()
 
         'Check if up/down is pressed
-        If UpHeld Then Cursory -= 1
-        If down Then Cursory += 1
+        If UpJustPressed Then Cursory -= 1
+        If DownJustPressed Then Cursory += 1
 
         'Setting max/min for cursor
         If Cursory > 5 Then Cursory = 5
@@ -220,7 +220,7 @@ Partial Public Class PaintJobs
         CursorPosy = (Cursory*58)+55
 
         'Open other menus on select, go back on back-Button pressed
-        If phoneselect then
+        If SelectJustPressed then
             If Cursory = 1 Then MenuID = 2
             If Cursory = 2 Then MenuID = 3
             If Cursory = 3 Then MenuID = 4
@@ -230,7 +230,7 @@ Partial Public Class PaintJobs
             Cursory = 1
         End If 
         ' Closing the menu also resets the cursor, so reopening starts at the first entry.
-        If phoneback then
+        If BackJustPressed then
             isMenuActive = False
             Cursorx = 1
             Cursory = 1
@@ -346,10 +346,10 @@ Partial Public Class PaintJobs
 
 
         'Check if left/right is pressed
-        If left Then Cursorx -= 1
-        If right Then Cursorx += 1
-        If UpHeld Then Cursory -= 1
-        If down Then Cursory += 1
+        If LeftJustPressed Then Cursorx -= 1
+        If RightJustPressed Then Cursorx += 1
+        If UpJustPressed Then Cursory -= 1
+        If DownJustPressed Then Cursory += 1
 
         'Setting max/min for cursor
         If MenuID = 2 or MenuID = 3 Then If Cursory > 3 Then Cursory = 3
@@ -367,7 +367,7 @@ Partial Public Class PaintJobs
         CursorPosx = (Cursorx*100)+4
 
         'Handle menu ID, go back on back-button
-        If phoneselect then
+        If SelectJustPressed then
             ' Every target ID here is at least 5, so a value set in the MenuID 2 block can never
             ' match the MenuID 3 or 4 tests that follow in the same select. Ranges: MenuID 2 gives
             ' 5-9, 10-16 and 17-21; MenuID 3 gives 27-31, 32-38 and 39-43; MenuID 4 gives 49-53
@@ -392,7 +392,7 @@ Partial Public Class PaintJobs
             Cursory = 1
         End If 
         ' Back always returns to the part menu, whichever paint-type menu was open.
-        If phoneback then
+        If BackJustPressed then
             MenuID = 1
             Cursorx = 1
             Cursory = 1

@@ -389,19 +389,19 @@ Partial Public Class PaintJobs
             Rect.Draw()
         End If
 
-        If left Then
+        If LeftJustPressed Then
             Cursorx = Cursorx - 1
         End If
 
-        If right Then
+        If RightJustPressed Then
             Cursorx = Cursorx + 1
         End If
 
-        If UpHeld Then
+        If UpJustPressed Then
             Cursory = Cursory - 1
         End If
 
-        If down Then
+        If DownJustPressed Then
             Cursory = Cursory + 1
         End If
 
@@ -1441,7 +1441,7 @@ Partial Public Class PaintJobs
             End If
         End If
 
-        If phoneselect Then
+        If SelectJustPressed Then
             If MenuID = 6 Or MenuID = 10 Or MenuID = 11 Or MenuID = 15 Or MenuID = 16 Or (MenuID >= 22 And MenuID <= 26) Or MenuID = 28 Or MenuID = 32 Or MenuID = 33 Or MenuID = 37 Or MenuID = 38 Or (MenuID >= 44 And MenuID <= 48) Or MenuID = 50 Or MenuID = 54 Or MenuID = 55 Or MenuID = 59 Or MenuID = 60 Or MenuID = 61 Or MenuID = 62 Then
                 SetColors()
             End If
@@ -1679,7 +1679,7 @@ Partial Public Class PaintJobs
 
         End If
 
-        If phoneback Then
+        If BackJustPressed Then
             If MenuID = 61 Or MenuID = 62 Then
                 ReturnColors()
                 MenuID = 1

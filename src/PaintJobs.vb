@@ -19,10 +19,6 @@ Partial Public Class PaintJobs
     Public KeyRight As Keys = Keys.NumPad6
     Public KeySelect As Keys = Keys.NumPad5
     Public KeyBack As Keys = Keys.NumPad0
-    ''' <summary>
-    ''' Defaults to True. The phoneback and phoneselect flags further down sit alongside the
-    ''' keyboard flags for this input path.
-    ''' </summary>
     Public UsePhoneKeys As Boolean = True
     Public RequiresMoney As Boolean = True
     Public OpenMenuEverywhere As Boolean = False
@@ -73,20 +69,20 @@ Partial Public Class PaintJobs
     ''' </summary>
     Public MenuID As Short = 0
     'Ignore these
-    Public UpPressed As Boolean
-    Public downt As Boolean
-    Public leftt As Boolean
-    Public rightt As Boolean
-    Public backt As Boolean
-    Public selectt As Boolean
-    Public UpHeld As Boolean
-    Public down As Boolean
-    Public left As Boolean
-    Public right As Boolean
-    Public RightNotJustPressed As Boolean
-    Public LeftNotJustPressed As Boolean
-    Public phoneback As Boolean
-    Public phoneselect As Boolean
+    Public UpReleased As Boolean
+    Public DownReleased As Boolean
+    Public LeftReleased As Boolean
+    Public RightReleased As Boolean
+    Public BackReleased As Boolean
+    Public SelectReleased As Boolean
+    Public UpJustPressed As Boolean
+    Public DownJustPressed As Boolean
+    Public LeftJustPressed As Boolean
+    Public RightJustPressed As Boolean
+    Public RightHeld As Boolean
+    Public LeftHeld As Boolean
+    Public BackJustPressed As Boolean
+    Public SelectJustPressed As Boolean
     'Cursor bla bla
     Public Cursorx As Short = 0
     Public Cursory As Short = 0
