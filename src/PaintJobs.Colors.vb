@@ -113,39 +113,39 @@ Partial Public Class PaintJobs
         ' The indices 7, 12, 15, 21, 120, 158 and 117 each fall in a different type in SetColors,
         ' so a confirmed preview is recorded with the group it was shown with.
         If MenuID = 63 Or MenuID = 70 Then
-            CurrentVehicle.PrimaryColor = 7
-            CurrentVehicle.SecondaryColor = 7
+            CurrentVehicle.PrimaryColor = VehicleColor.MetallicShadowSilver
+            CurrentVehicle.SecondaryColor = VehicleColor.MetallicShadowSilver
         End If
-        If MenuID = 75 Or MenuID = 82 Then CurrentVehicle.PrimaryColor = 7
-        If MenuID = 87 Then CurrentVehicle.SecondaryColor = 7
+        If MenuID = 75 Or MenuID = 82 Then CurrentVehicle.PrimaryColor = VehicleColor.MetallicShadowSilver
+        If MenuID = 87 Then CurrentVehicle.SecondaryColor = VehicleColor.MetallicShadowSilver
 
         If MenuID = 64 Then
-            CurrentVehicle.PrimaryColor = 12
-            CurrentVehicle.SecondaryColor = 12
+            CurrentVehicle.PrimaryColor = VehicleColor.MatteBlack
+            CurrentVehicle.SecondaryColor = VehicleColor.MatteBlack
         End If
-        If MenuID = 76 Then CurrentVehicle.PrimaryColor = 12
-        If MenuID = 88 Then CurrentVehicle.SecondaryColor = 12
+        If MenuID = 76 Then CurrentVehicle.PrimaryColor = VehicleColor.MatteBlack
+        If MenuID = 88 Then CurrentVehicle.SecondaryColor = VehicleColor.MatteBlack
 
         If MenuID = 65 Or MenuID = 71 Then
-            CurrentVehicle.PrimaryColor = 15
-            CurrentVehicle.SecondaryColor = 15
+            CurrentVehicle.PrimaryColor = VehicleColor.UtilBlack
+            CurrentVehicle.SecondaryColor = VehicleColor.UtilBlack
         End If
-        If MenuID = 77 Or MenuID = 83 Then CurrentVehicle.PrimaryColor = 15
-        If MenuID = 89 Then CurrentVehicle.SecondaryColor = 15
+        If MenuID = 77 Or MenuID = 83 Then CurrentVehicle.PrimaryColor = VehicleColor.UtilBlack
+        If MenuID = 89 Then CurrentVehicle.SecondaryColor = VehicleColor.UtilBlack
 
         If MenuID = 66 Or MenuID = 72 Then
-            CurrentVehicle.PrimaryColor = 21
-            CurrentVehicle.SecondaryColor = 21
+            CurrentVehicle.PrimaryColor = VehicleColor.WornBlack
+            CurrentVehicle.SecondaryColor = VehicleColor.WornBlack
         End If
-        If MenuID = 78 Or MenuID = 84 Then CurrentVehicle.PrimaryColor = 21
-        If MenuID = 90 Then CurrentVehicle.SecondaryColor = 21
+        If MenuID = 78 Or MenuID = 84 Then CurrentVehicle.PrimaryColor = VehicleColor.WornBlack
+        If MenuID = 90 Then CurrentVehicle.SecondaryColor = VehicleColor.WornBlack
 
         If MenuID = 67 Then
-            CurrentVehicle.PrimaryColor = 120
-            CurrentVehicle.SecondaryColor = 120
+            CurrentVehicle.PrimaryColor = VehicleColor.Chrome
+            CurrentVehicle.SecondaryColor = VehicleColor.Chrome
         End If
-        If MenuID = 79 Then CurrentVehicle.PrimaryColor = 120
-        If MenuID = 91 Then CurrentVehicle.SecondaryColor = 120
+        If MenuID = 79 Then CurrentVehicle.PrimaryColor = VehicleColor.Chrome
+        If MenuID = 91 Then CurrentVehicle.SecondaryColor = VehicleColor.Chrome
 
         If MenuID = 68 Or MenuID = 73 Then
             CurrentVehicle.PrimaryColor = 158
@@ -155,11 +155,11 @@ Partial Public Class PaintJobs
         If MenuID = 92 Then CurrentVehicle.SecondaryColor = 158
 
         If MenuID = 69 Or MenuID = 74 Then
-            CurrentVehicle.PrimaryColor = 117
-            CurrentVehicle.SecondaryColor = 117
+            CurrentVehicle.PrimaryColor = VehicleColor.BrushedSteel
+            CurrentVehicle.SecondaryColor = VehicleColor.BrushedSteel
         End If
-        If MenuID = 81 Or MenuID = 86 Then CurrentVehicle.PrimaryColor = 117
-        If MenuID = 93 Then CurrentVehicle.SecondaryColor = 117
+        If MenuID = 81 Or MenuID = 86 Then CurrentVehicle.PrimaryColor = VehicleColor.BrushedSteel
+        If MenuID = 93 Then CurrentVehicle.SecondaryColor = VehicleColor.BrushedSteel
 
         If MenuID >= 63 And MenuID <= 74 Then
             PaintColorCustom = Color.FromArgb(255, CustomRed, CustomGreen, CustomBlue)
@@ -269,7 +269,7 @@ Partial Public Class PaintJobs
                     Or CurrentVehicle.PrimaryColor = 133 Then
                     OldPaintType1 = 4
                     'Chrome
-                ElseIf CurrentVehicle.PrimaryColor = 120 Then
+                ElseIf CurrentVehicle.PrimaryColor = VehicleColor.Chrome Then
                     OldPaintType1 = 5
                     'Misc
                 ElseIf CurrentVehicle.PrimaryColor = 158 Then
@@ -326,7 +326,7 @@ Partial Public Class PaintJobs
                 Or CurrentVehicle.SecondaryColor = 133 Then
                     OldPaintType2 = 4
                     'Chrome
-                ElseIf CurrentVehicle.SecondaryColor = 120 Then
+                ElseIf CurrentVehicle.SecondaryColor = VehicleColor.Chrome Then
                     OldPaintType2 = 5
                     'Misc
                 ElseIf CurrentVehicle.SecondaryColor = 158 Then
@@ -434,7 +434,7 @@ Partial Public Class PaintJobs
                     Or CurrentVehicle.PrimaryColor = 133 Then
                         OldPaintType1 = 4
                         'Chrome
-                    ElseIf CurrentVehicle.PrimaryColor = 120 Then
+                    ElseIf CurrentVehicle.PrimaryColor = VehicleColor.Chrome Then
                         OldPaintType1 = 5
                         'Misc
                     ElseIf CurrentVehicle.PrimaryColor = 158 Then
@@ -491,7 +491,7 @@ Partial Public Class PaintJobs
                     Or CurrentVehicle.SecondaryColor = 133 Then
                         OldPaintType2 = 4
                         'Chrome
-                    ElseIf CurrentVehicle.SecondaryColor = 120 Then
+                    ElseIf CurrentVehicle.SecondaryColor = VehicleColor.Chrome Then
                         OldPaintType2 = 5
                         'Misc
                     ElseIf CurrentVehicle.SecondaryColor = 158 Then
@@ -565,13 +565,13 @@ Partial Public Class PaintJobs
             ' 21, 120, 158 and 117, plus 0, which falls through to type 1. So recording the
             ' restored vehicle again yields the same type. The recorded custom RGB is written
             ' after the index.
-            If OldPaintType1 = 1 Then CurrentVehicle.PrimaryColor = 0
-            If OldPaintType1 = 2 Then CurrentVehicle.PrimaryColor = 12
-            If OldPaintType1 = 3 Then CurrentVehicle.PrimaryColor = 15
-            If OldPaintType1 = 4 Then CurrentVehicle.PrimaryColor = 21
-            If OldPaintType1 = 5 Then CurrentVehicle.PrimaryColor = 120
+            If OldPaintType1 = 1 Then CurrentVehicle.PrimaryColor = VehicleColor.MetallicBlack
+            If OldPaintType1 = 2 Then CurrentVehicle.PrimaryColor = VehicleColor.MatteBlack
+            If OldPaintType1 = 3 Then CurrentVehicle.PrimaryColor = VehicleColor.UtilBlack
+            If OldPaintType1 = 4 Then CurrentVehicle.PrimaryColor = VehicleColor.WornBlack
+            If OldPaintType1 = 5 Then CurrentVehicle.PrimaryColor = VehicleColor.Chrome
             If OldPaintType1 = 6 Then CurrentVehicle.PrimaryColor = 158
-            If OldPaintType1 = 7 Then CurrentVehicle.PrimaryColor = 117
+            If OldPaintType1 = 7 Then CurrentVehicle.PrimaryColor = VehicleColor.BrushedSteel
             CurrentVehicle.CustomPrimaryColor = OldColorCustom1
         End If
         If isColor1Custom = False Then
@@ -583,13 +583,13 @@ Partial Public Class PaintJobs
 
         If isColor2Custom = True Then
 
-            If OldPaintType2 = 1 Then CurrentVehicle.SecondaryColor = 0
-            If OldPaintType2 = 2 Then CurrentVehicle.SecondaryColor = 12
-            If OldPaintType2 = 3 Then CurrentVehicle.SecondaryColor = 15
-            If OldPaintType2 = 4 Then CurrentVehicle.SecondaryColor = 21
-            If OldPaintType2 = 5 Then CurrentVehicle.SecondaryColor = 120
+            If OldPaintType2 = 1 Then CurrentVehicle.SecondaryColor = VehicleColor.MetallicBlack
+            If OldPaintType2 = 2 Then CurrentVehicle.SecondaryColor = VehicleColor.MatteBlack
+            If OldPaintType2 = 3 Then CurrentVehicle.SecondaryColor = VehicleColor.UtilBlack
+            If OldPaintType2 = 4 Then CurrentVehicle.SecondaryColor = VehicleColor.WornBlack
+            If OldPaintType2 = 5 Then CurrentVehicle.SecondaryColor = VehicleColor.Chrome
             If OldPaintType2 = 6 Then CurrentVehicle.SecondaryColor = 158
-            If OldPaintType2 = 7 Then CurrentVehicle.SecondaryColor = 117
+            If OldPaintType2 = 7 Then CurrentVehicle.SecondaryColor = VehicleColor.BrushedSteel
             CurrentVehicle.CustomSecondaryColor = OldColorCustom2
         End If
         If isColor2Custom = False Then

@@ -266,7 +266,7 @@ Partial Public Class PaintJobs
                 If Entity.Exists(CurrentVehicle) Then
                     ' While the primary colour is 120, the car is kept clean even with the menu
                     ' closed.
-                    If CurrentVehicle.DirtLevel <> 0 And CurrentVehicle.PrimaryColor = 120 Then CurrentVehicle.DirtLevel = 0
+                    If CurrentVehicle.DirtLevel <> 0 And CurrentVehicle.PrimaryColor = VehicleColor.Chrome Then CurrentVehicle.DirtLevel = 0
                 End If
             End If
         End If

@@ -17,10 +17,10 @@ Partial Public Class PaintJobs
         Rect = New UIRectangle(New Point(13, 113), New Size(100, 300), Color.FromArgb(100, 0, 0, 0))
         Rect.Draw()
 
-        Text = New UIText("NFS-like Paintjobs By VELTEBEX", New Point(20, 15), 1.0F, Color.FromArgb(255, 255, 255, 255), GTA.Font.HouseScript, 0)
+        Text = New UIText("NFS-like Paintjobs By VELTEBEX", New Point(20, 15), 1.0F, Color.FromArgb(255, 255, 255, 255), GTA.Font.HouseScript, False)
         Text.Draw()
 
-        Text = New UIText("Choose color:", New Point(20, 65), 0.7F, Color.FromArgb(255, 60, 200, 255), GTA.Font.ChaletComprimeCologne, 0)
+        Text = New UIText("Choose color:", New Point(20, 65), 0.7F, Color.FromArgb(255, 60, 200, 255), GTA.Font.ChaletComprimeCologne, False)
         Text.Draw()
 
         Rect = New UIRectangle(New Point(CursorPosx, CursorPosy), New Size(38, 38), Color.FromArgb(255, 0, 0, 0))
@@ -29,11 +29,11 @@ Partial Public Class PaintJobs
         Rect = New UIRectangle(New Point(CursorPosx + 2, CursorPosy + 2), New Size(34, 34), Color.FromArgb(255, 255, 255, 255))
         Rect.Draw()
 
-        Text = New UIText("Normal", New Point(20, 117), 0.7F, Color.FromArgb(255, 255, 255, 255), GTA.Font.ChaletComprimeCologne, 0)
+        Text = New UIText("Normal", New Point(20, 117), 0.7F, Color.FromArgb(255, 255, 255, 255), GTA.Font.ChaletComprimeCologne, False)
         Text.Draw()
 
         If MenuID = 5 Or (MenuID >= 7 And MenuID <= 9) Or (MenuID >= 12 And MenuID <= 14) Or (MenuID >= 17 And MenuID <= 21) Or MenuID = 27 Or (MenuID >= 29 And MenuID <= 31) Or (MenuID >= 34 And MenuID <= 36) Or (MenuID >= 39 And MenuID <= 43) Or MenuID = 49 Or (MenuID >= 51 And MenuID <= 53) Or (MenuID >= 56 And MenuID <= 58) Then
-            Text = New UIText("Custom", New Point(20, 345), 0.7F, Color.FromArgb(255, 255, 255, 255), GTA.Font.ChaletComprimeCologne, 0)
+            Text = New UIText("Custom", New Point(20, 345), 0.7F, Color.FromArgb(255, 255, 255, 255), GTA.Font.ChaletComprimeCologne, False)
             Text.Draw()
         End If
 
