@@ -270,14 +270,14 @@ Partial Public Class PaintJobs
                 End If
             End If
         End If
-        ' CurrentIndex wraps at 3600, and 3600 is a multiple of 60, so the step below keeps an
+        ' TickCounter wraps at 3600, and 3600 is a multiple of 60, so the step below keeps an
         ' even spacing across the wrap.
-        CurrentIndex = CurrentIndex + 1
-        If CurrentIndex >= 3600 Then CurrentIndex = 0
+        TickCounter = TickCounter + 1
+        If TickCounter >= 3600 Then TickCounter = 0
         ' This turns the hotkey back on once every 60 ticks. For example, a press on tick 5 blocks
         ' the key until tick 61. So the key works at most once per 60 ticks, and it may wait up to
         ' 60 ticks after a press.
-        If CurrentIndex Mod 60 = 1 Then KeyDownEnabled = True
+        If TickCounter Mod 60 = 1 Then KeyDownEnabled = True
     End Sub
 
     Sub Pressed(sender As Object, k As KeyEventArgs) Handles Me.KeyDown

@@ -23,10 +23,6 @@ Partial Public Class PaintJobs
     Public RequiresMoney As Boolean = True
     Public OpenMenuEverywhere As Boolean = False
     Public PaintingSound As Boolean = True
-    ''' <summary>
-    ''' Short with a default of 0. The values it may take are set by the code that reads it, not
-    ''' here.
-    ''' </summary>
     Public SoundType As Short = 0
     Public Volume As Integer = 50
     ''' <summary>
@@ -48,25 +44,14 @@ Partial Public Class PaintJobs
     Public Text As UIText
     Public KeyDownEnabled As Boolean = True
     Public MenuPending As Boolean = True
-    ''' <summary>
-    ''' Typed As Object but holding a boxed Boolean False, so reading it as a Boolean needs a
-    ''' conversion and comparisons against it are late-bound.
-    ''' </summary>
-    Public MenuOpenedAtLocation As Object = False
-    ''' <summary>
-    ''' Also an Object holding a boxed False rather than a Boolean field, so the same late-bound
-    ''' conversion applies when it is tested.
-    ''' </summary>
-    Public blipsSpawned As Object = False
+    Public MenuOpenedAtLocation As Boolean = False
+    Public blipsSpawned As Boolean = False
     Public blip1 As Blip
     Public blip2 As Blip
     Public blip3 As Blip
-    Public CurrentIndex As Integer = 0
+    Public TickCounter As Integer = 0
     'Script-breaking non-changable variables
     Public isMenuActive As Boolean = False
-    ''' <summary>
-    ''' Starts at 0 when the script is created, since the constructor sets nothing.
-    ''' </summary>
     Public MenuID As Short = 0
     'Ignore these
     Public UpReleased As Boolean
@@ -95,19 +80,10 @@ Partial Public Class PaintJobs
     Public CustomRed As Short = 0
     Public CustomGreen As Short = 0
     Public CustomBlue As Short = 0
-    ''' <summary>
-    ''' Start as False until assigned.
-    ''' </summary>
     Public isColor1Custom As Boolean
     Public isColor2Custom As Boolean
-    ''' <summary>
-    ''' These Short fields carry no initializer, so they start at 0.
-    ''' </summary>
     Public OldPaintType1 As Short
     Public OldPaintType2 As Short
-    ''' <summary>
-    ''' VehicleColor fields with no initializer hold the enum's zero value until assigned.
-    ''' </summary>
     Public OldColor1 As GTA.VehicleColor
     Public OldColor2 As GTA.VehicleColor
     Public OldColor3 As GTA.VehicleColor
@@ -121,13 +97,7 @@ Partial Public Class PaintJobs
     Public OldColorCustom2 As System.Drawing.Color
     Public SelectedColor As GTA.VehicleColor
     Public SelectedColorp As GTA.VehicleColor
-    ''' <summary>
-    ''' Also starts as Color.Empty, with alpha 0, until a colour is chosen.
-    ''' </summary>
     Public CurrentColor As System.Drawing.Color
-    ''' <summary>
-    ''' Starts at 0, so nothing is charged until a price is set.
-    ''' </summary>
     Public Price As Integer = 0
     'Colors
     Public PaintColor0 As Color = Color.FromArgb(255, 13, 17, 22)
@@ -303,10 +273,6 @@ Partial Public Class PaintJobs
     ''' </summary>
     Public PaintColorCustom As Color = Color.FromArgb(255, 0, 0, 0)
 
-    ''' <summary>
-    ''' Nothing is initialised here. Every field relies on its declaration default, and
-    ''' settingsloaded stays False until set elsewhere in the class.
-    ''' </summary>
     Public Sub New()
     End Sub
 End Class
