@@ -12,62 +12,62 @@ Partial Public Class PaintJobs
     ''' binding is always overwritten, with a default when its text is unknown.
     ''' </summary>
     Public Sub LoadSettings()
-        Dim variable As String = ""
+        Dim value As String = ""
 
         ' Only the exact texts "True" and "False" change a switch. Anything else, including an
         ' absent entry, leaves the field at whatever it held before this call.
-        variable = Settings.GetValue("SETTINGS", "USEPHONEKEYSINSTEAD")
-        If (variable = "True") Then UsePhoneKeys = True
-        If (variable = "False") Then UsePhoneKeys = False
+        value = Settings.GetValue("SETTINGS", "USEPHONEKEYSINSTEAD")
+        If (value = "True") Then UsePhoneKeys = True
+        If (value = "False") Then UsePhoneKeys = False
 
-        variable = Settings.GetValue("SETTINGS", "REQUIRESMONEY")
-        If (variable = "True") Then RequiresMoney = True
-        If (variable = "False") Then RequiresMoney = False
+        value = Settings.GetValue("SETTINGS", "REQUIRESMONEY")
+        If (value = "True") Then RequiresMoney = True
+        If (value = "False") Then RequiresMoney = False
 
-        variable = Settings.GetValue("SETTINGS", "OPENMENUEVERYWHERE")
-        If (variable = "True") Then OpenMenuEverywhere = True
-        If (variable = "False") Then OpenMenuEverywhere = False
+        value = Settings.GetValue("SETTINGS", "OPENMENUEVERYWHERE")
+        If (value = "True") Then OpenMenuEverywhere = True
+        If (value = "False") Then OpenMenuEverywhere = False
 
         ' SOUNDTYPE and VOLUME below are parsed even when this switch is False, so a bad number in
         ' either still stops the load.
-        variable = Settings.GetValue("SETTINGS", "PAINTINGSOUND")
-        If (variable = "True") Then PaintingSound = True
-        If (variable = "False") Then PaintingSound = False
-        variable = Settings.GetValue("SETTINGS", "SOUNDTYPE")
+        value = Settings.GetValue("SETTINGS", "PAINTINGSOUND")
+        If (value = "True") Then PaintingSound = True
+        If (value = "False") Then PaintingSound = False
+        value = Settings.GetValue("SETTINGS", "SOUNDTYPE")
         ' CInt accepts any numeric text and rounds half to even, so "2.5" gives 2 and "3.5" gives
         ' 4. CShort then throws OverflowException for results outside -32768 to 32767. Empty or
         ' non-numeric text throws InvalidCastException.
-        SoundType = CShort(CInt(variable))
-        variable = Settings.GetValue("SETTINGS", "VOLUME")
+        SoundType = CShort(CInt(value))
+        value = Settings.GetValue("SETTINGS", "VOLUME")
         ' Parsed with the current culture, then rounded half to even, so "62.5" gives 62 and
         ' "63.5" gives 64. Under a culture whose decimal mark is a comma, "1.5" reads as 15
         ' because the period is taken as a group separator. A Nothing value gives 0, while empty
         ' or non-numeric text throws FormatException.
-        Volume = CInt(Convert.ToSingle(variable))
+        Volume = CInt(Convert.ToSingle(value))
 
         ' Only X and Y are stored for each custom location. The same culture rules as VOLUME
         ' apply, so coordinates written with a period decimal mark change meaning on comma-decimal
         ' systems, and an empty entry throws.
-        variable = Settings.GetValue("SETTINGS", "CUSTOMLOCATION1X")
-        CustomLocation1X = Convert.ToSingle(variable)
-        variable = Settings.GetValue("SETTINGS", "CUSTOMLOCATION1Y")
-        CustomLocation1Y = Convert.ToSingle(variable)
+        value = Settings.GetValue("SETTINGS", "CUSTOMLOCATION1X")
+        CustomLocation1X = Convert.ToSingle(value)
+        value = Settings.GetValue("SETTINGS", "CUSTOMLOCATION1Y")
+        CustomLocation1Y = Convert.ToSingle(value)
 
-        variable = Settings.GetValue("SETTINGS", "CUSTOMLOCATION2X")
-        CustomLocation2X = Convert.ToSingle(variable)
-        variable = Settings.GetValue("SETTINGS", "CUSTOMLOCATION2Y")
-        CustomLocation2Y = Convert.ToSingle(variable)
+        value = Settings.GetValue("SETTINGS", "CUSTOMLOCATION2X")
+        CustomLocation2X = Convert.ToSingle(value)
+        value = Settings.GetValue("SETTINGS", "CUSTOMLOCATION2Y")
+        CustomLocation2Y = Convert.ToSingle(value)
 
-        variable = Settings.GetValue("SETTINGS", "CUSTOMLOCATION3X")
-        CustomLocation3X = Convert.ToSingle(variable)
-        variable = Settings.GetValue("SETTINGS", "CUSTOMLOCATION3Y")
-        CustomLocation3Y = Convert.ToSingle(variable)
+        value = Settings.GetValue("SETTINGS", "CUSTOMLOCATION3X")
+        CustomLocation3X = Convert.ToSingle(value)
+        value = Settings.GetValue("SETTINGS", "CUSTOMLOCATION3Y")
+        CustomLocation3Y = Convert.ToSingle(value)
 
-        variable = Settings.GetValue("SETTINGS", "KEYOPEN")
+        value = Settings.GetValue("SETTINGS", "KEYOPEN")
         ' The seven key blocks below accept the same names: A to Z, F1 to F12, 0 to 9, NumPad0 to
         ' NumPad9, Enter, Return and Back. Each block is its own copy, so a name added to one is
         ' unknown to the others until it is added there too.
-        Select Case variable
+        Select Case value
             Case "A" : KeyOpen = Keys.A
             Case "B" : KeyOpen = Keys.B
             Case "C" : KeyOpen = Keys.C
@@ -137,8 +137,8 @@ Partial Public Class PaintJobs
             Case Else : KeyOpen = Keys.E
         End Select
 
-        variable = Settings.GetValue("SETTINGS", "KEYUP")
-        Select Case variable
+        value = Settings.GetValue("SETTINGS", "KEYUP")
+        Select Case value
             Case "A" : KeyUps = Keys.A
             Case "B" : KeyUps = Keys.B
             Case "C" : KeyUps = Keys.C
@@ -204,8 +204,8 @@ Partial Public Class PaintJobs
             Case Else : KeyUps = Keys.NumPad8
         End Select
 
-        variable = Settings.GetValue("SETTINGS", "KEYDOWN")
-        Select Case variable
+        value = Settings.GetValue("SETTINGS", "KEYDOWN")
+        Select Case value
             Case "A" : KeyDowns = Keys.A
             Case "B" : KeyDowns = Keys.B
             Case "C" : KeyDowns = Keys.C
@@ -271,8 +271,8 @@ Partial Public Class PaintJobs
             Case Else : KeyDowns = Keys.NumPad2
         End Select
 
-        variable = Settings.GetValue("SETTINGS", "KEYLEFT")
-        Select Case variable
+        value = Settings.GetValue("SETTINGS", "KEYLEFT")
+        Select Case value
             Case "A" : KeyLeft = Keys.A
             Case "B" : KeyLeft = Keys.B
             Case "C" : KeyLeft = Keys.C
@@ -338,8 +338,8 @@ Partial Public Class PaintJobs
             Case Else : KeyLeft = Keys.NumPad4
         End Select
 
-        variable = Settings.GetValue("SETTINGS", "KEYRIGHT")
-        Select Case variable
+        value = Settings.GetValue("SETTINGS", "KEYRIGHT")
+        Select Case value
             Case "A" : KeyRight = Keys.A
             Case "B" : KeyRight = Keys.B
             Case "C" : KeyRight = Keys.C
@@ -405,8 +405,8 @@ Partial Public Class PaintJobs
             Case Else : KeyRight = Keys.NumPad6
         End Select
 
-        variable = Settings.GetValue("SETTINGS", "KEYSELECT")
-        Select Case variable
+        value = Settings.GetValue("SETTINGS", "KEYSELECT")
+        Select Case value
             Case "A" : KeySelect = Keys.A
             Case "B" : KeySelect = Keys.B
             Case "C" : KeySelect = Keys.C
@@ -472,8 +472,8 @@ Partial Public Class PaintJobs
             Case Else : KeySelect = Keys.NumPad5
         End Select
 
-        variable = Settings.GetValue("SETTINGS", "KEYBACK")
-        Select Case variable
+        value = Settings.GetValue("SETTINGS", "KEYBACK")
+        Select Case value
             Case "A" : KeyBack = Keys.A
             Case "B" : KeyBack = Keys.B
             Case "C" : KeyBack = Keys.C
